@@ -60,6 +60,7 @@ Public Class Form1
                 readstr = strmrea.ReadToEnd()
             Finally
                 If Not (strmrea Is Nothing) Then strmrea.Dispose()
+                pical.Dispose()   ' Release the process handle
             End Try
             Return readstr
 
