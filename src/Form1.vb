@@ -21,7 +21,7 @@ Public Class Form1
             MyFiles = CType(e.Data.GetData(DataFormats.FileDrop), String())
             ' Loop through the array and add the files to the list.
             For I = 0 To MyFiles.Length - 1
-                TextBox1.Text = TextBox1.Text & Do_File(MyFiles(I)) & Chr(13) & Chr(10) & Chr(13) & Chr(10)
+                TextBox1.Text = TextBox1.Text & Do_File(MyFiles(I)) & vbCrLf & vbCrLf
                 ' Lets the text box repaint between files, since this loop runs on the UI thread.
                 Application.DoEvents()
             Next
