@@ -47,7 +47,7 @@ Public Class Form1
             End If
 
             pical = New System.Diagnostics.Process()
-            ptinfo = New System.Diagnostics.ProcessStartInfo("nibconv.exe", Chr(34) & Filen & Chr(34) & " " & Chr(34) & Filout & Chr(34))
+            ptinfo = New System.Diagnostics.ProcessStartInfo("nibconv.exe", ControlChars.Quote & Filen & ControlChars.Quote & " " & ControlChars.Quote & Filout & ControlChars.Quote)
             ' Must be False for RedirectStandardOutput to work.
             ptinfo.UseShellExecute = False   ' disable the shell (SHELL_EXEC)
             ptinfo.RedirectStandardOutput = True   ' enable the stdout stream
