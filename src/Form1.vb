@@ -31,7 +31,7 @@ Public Class Form1
     Private Function Do_File(ByVal Filen As String) As String
         Dim Ext As String
         Dim Filout As String
-        Dim pical As System.Diagnostics.Process
+        Dim proc As System.Diagnostics.Process
         Dim ptinfo As System.Diagnostics.ProcessStartInfo
         Dim readstr As String
         Dim strmrea As System.IO.StreamReader
@@ -46,21 +46,21 @@ Public Class Form1
                 Return "skipping file: " & Filen & " (converted file already exists)"
             End If
 
-            pical = New System.Diagnostics.Process()
+            proc = New System.Diagnostics.Process()
             ptinfo = New System.Diagnostics.ProcessStartInfo("nibconv.exe", ControlChars.Quote & Filen & ControlChars.Quote & " " & ControlChars.Quote & Filout & ControlChars.Quote)
             ' Must be False for RedirectStandardOutput to work.
             ptinfo.UseShellExecute = False   ' disable the shell (SHELL_EXEC)
             ptinfo.RedirectStandardOutput = True   ' enable the stdout stream
-            pical.StartInfo = ptinfo    ' Include the process info into the process
-            pical.Start()   ' Start the process
-            strmrea = pical.StandardOutput     ' Stream input...
+            proc.StartInfo = ptinfo    ' Include the process info into the process
+            proc.Start()   ' Start the process
+            strmrea = proc.StandardOutput     ' Stream input...
             Try
                 ' Blocks until the converter closes its output, so files are converted one at a
                 ' time.
                 readstr = strmrea.ReadToEnd()
             Finally
                 If Not (strmrea Is Nothing) Then strmrea.Dispose()
-                pical.Dispose()   ' Release the process handle
+                proc.Dispose()   ' Release the process handle
             End Try
             Return readstr
 
